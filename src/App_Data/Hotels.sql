@@ -1,0 +1,10 @@
+CREATE TABLE HotelMainTable (ID INTEGER PRIMARY KEY, HotelName TEXT, Location TEXT, Stars INTEGER, PostCode TEXT, ContactDetails TEXT, HotelUrl TEXT, Description TEXT, Picture TEXT);
+CREATE TABLE HotelViewedByusers (Hotelfkid INTEGER, TravellerName TEXT);
+CREATE TABLE HotelViewedByusersids (Hotelfkid INTEGER, userfkid INTEGER);
+CREATE TABLE Comments (Author TEXT, Title TEXT, Comment TEXT, HotelID_FK INTEGER);
+CREATE TABLE Tags (ID INTEGER PRIMARY KEY, Tag TEXT);
+CREATE TABLE HotelTagjunction (Hotel_fkind INTEGER, Tag_fkind INTEGER);
+CREATE TABLE Rating (Username TEXT, Hotel_fkID INTEGER, Rate INTEGER);
+CREATE TABLE HotelLikes (Hotel_fkID INTEGER, UserName TEXT, Liketime TEXT);
+CREATE TABLE Users (UserID INTEGER PRIMARY KEY, UserName TEXT, Password TEXT);
+INSERT INTO Users (UserName, Password) VALUES ('anna', 'anna123'), ('ben', 'ben123');

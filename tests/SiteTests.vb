@@ -1,0 +1,61 @@
+' Drives the site that ./test.sh serves at http://127.0.0.1:8080/ on a fresh database, as a browser would.
+Imports System.IO
+Imports System.Net
+Imports System.Net.Http
+Imports System.Text.RegularExpressions
+Imports Mono.Data.Sqlite
+Imports Xunit
+
+Public Class SiteTests
+    Private Const Site As String = "http://127.0.0.1:8080/"
+    Private Shared ReadOnly Root As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "src")
+
+    Private ReadOnly client As New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer})
+    Private url As String
+    Private page As String
+
+    Private Function Show(ByVal response As HttpResponseMessage) As String
+        url = response.RequestMessage.RequestUri.ToString()
+        page = response.Content.ReadAsStringAsync().Result
+        Return page
+    End Function
+
+    Private Function Open(ByVal address As String) As String
+        Return Show(client.GetAsync(Site & address).Result)
+    End Function
+
+    ' Posts the form of the page last shown: its hidden fields, the given fields and a picture, if any.
+    Private Function Submit(ByVal fields As String(), Optional ByVal fileName As String = Nothing, Optional ByVal file As Byte() = Nothing) As String
+        Dim form As New MultipartFormDataContent
+        For Each hidden As Match In Regex.Matches(page, "<input type=""hidden"" name=""([^""]*)"" id=""[^""]*"" value=""([^""]*)""")
+            form.Add(New StringContent(WebUtility.HtmlDecode(hidden.Groups(2).Value)), hidden.Groups(1).Value)
+        Next
+        For i As Integer = 0 To fields.Length - 1 Step 2
+            form.Add(New StringContent(fields(i + 1)), fields(i))
+        Next
+        If fileName IsNot Nothing Then form.Add(New ByteArrayContent(file), "f_Picture", fileName)
+        Return Show(client.PostAsync(url, form).Result)
+    End Function
+
+    Private Shared Function Query(ByVal sql As String, ByVal ParamArray values As Object()) As Object
+        Using connection As New SqliteConnection("Data Source=" & Path.Combine(Root, "App_Data", "Hotels.db"))
+            connection.Open()
+            Dim command As New SqliteCommand(sql, connection)
+            For Each value As Object In values
+                command.Parameters.AddWithValue(Nothing, value)
+            Next
+            Return command.ExecuteScalar()
+        End Using
+    End Function
+
+    Private Shared Function NewHotel(ByVal name As String) As Long
+        Return Query("INSERT INTO HotelMainTable(HotelName, Stars, Picture) VALUES (?, 3, 'liked.png'); SELECT last_insert_rowid()", name)
+    End Function
+
+    <Fact>
+    Public Sub HotelListLinksEachHotelToItsDetails()
+        Dim hotel As Long = NewHotel("Sea View")
+        Assert.Contains("<a href=""Details.aspx?ID=" & hotel & """>Sea View</a>", Open(""))
+    End Sub
+
+End Class
