@@ -52,10 +52,32 @@ Public Class SiteTests
         Return Query("INSERT INTO HotelMainTable(HotelName, Stars, Picture) VALUES (?, 3, 'liked.png'); SELECT last_insert_rowid()", name)
     End Function
 
+    ' Sends the add-hotel form with a file and gives the path that the hotel's picture has under Image.
+    Private Function AddHotel(ByVal name As String, ByVal fileName As String, ByVal file As Byte()) As String
+        Open("AddHotel.aspx")
+        Submit({"tb_HotelName", name, "tb_Stars", "4", "btn_AddNewHotel", "Add hotel"}, fileName, file)
+        Return Path.Combine(Root, "Image", Query("SELECT Picture FROM HotelMainTable WHERE HotelName = ?", name))
+    End Function
+
     <Fact>
     Public Sub HotelListLinksEachHotelToItsDetails()
         Dim hotel As Long = NewHotel("Sea View")
         Assert.Contains("<a href=""Details.aspx?ID=" & hotel & """>Sea View</a>", Open(""))
+    End Sub
+
+    <Fact>
+    Public Sub HotelAddedWithPictureShowsInListAndItsPictureIsSaved()
+        Dim picture As String = AddHotel("Hill Inn", "hill.png", File.ReadAllBytes(Path.Combine(Root, "Image", "liked.png")))
+        Assert.EndsWith("/list.aspx", url)
+        Assert.Contains(">Hill Inn</a>", page)
+        Assert.True(File.Exists(picture))
+    End Sub
+
+    <Fact>
+    Public Sub HotelSentWithFileThatIsNoImageIsAddedAndNoFileSaved()
+        Dim picture As String = AddHotel("Note Inn", "notes.txt", {65, 66})
+        Assert.EndsWith(".txt", picture)
+        Assert.False(File.Exists(picture))
     End Sub
 
 End Class
