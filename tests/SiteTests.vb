@@ -52,6 +52,11 @@ Public Class SiteTests
         Return Query("INSERT INTO HotelMainTable(HotelName, Stars, Picture) VALUES (?, 3, 'liked.png'); SELECT last_insert_rowid()", name)
     End Function
 
+    Private Function SignIn(ByVal hotel As Long, Optional ByVal password As String = "anna123") As String
+        Open("Details.aspx?ID=" & hotel)
+        Return Submit({"Login1$UserName", "anna", "Login1$Password", password, "Login1$LoginButton", "Log In"})
+    End Function
+
     ' Sends the add-hotel form with a file and gives the path that the hotel's picture has under Image.
     Private Function AddHotel(ByVal name As String, ByVal fileName As String, ByVal file As Byte()) As String
         Open("AddHotel.aspx")
@@ -80,4 +85,66 @@ Public Class SiteTests
         Assert.False(File.Exists(picture))
     End Sub
 
+    <Fact>
+    Public Sub SignInWithRightPasswordReachesTheHotelAskedFor()
+        Dim hotel As Long = NewHotel("Sign Inn")
+        SignIn(hotel, "wrong")
+        Assert.Contains("/Login.aspx", url)
+        Dim html As String = SignIn(hotel)
+        Assert.EndsWith("/Details.aspx?ID=" & hotel, url)
+        Assert.Contains("<td>Sign Inn</td>", html)
+        Assert.Contains("<td>***</td>", html)
+        Assert.Contains("<img src=""Image/liked.png""", html)
+    End Sub
+
+    <Fact>
+    Public Sub VisitIsRecordedOnceAndCountedInChart2()
+        Dim hotel As Long = NewHotel("Visit Inn")
+        SignIn(hotel)
+        Dim html As String = Submit({"Rating1", "3", "Button3", "Rate"})
+        Assert.Equal(1L, Query("SELECT COUNT(*) FROM HotelViewedByusers WHERE Hotelfkid = ? AND TravellerName = ?", hotel, "anna"))
+        Assert.Equal(Query("SELECT UserID FROM Users WHERE UserName = ?", "anna"), Query("SELECT userfkid FROM HotelViewedByusersids WHERE Hotelfkid = ?", hotel))
+        Assert.Contains("Views by traveller</th></tr><tr><td>anna</td><td>1</td></tr></table>", html)
+    End Sub
+
+    <Fact>
+    Public Sub CommentShowsOncePostedAndOneWithoutTitlePostsNothing()
+        Dim hotel As Long = NewHotel("Comment Inn")
+        SignIn(hotel)
+        Assert.Contains("No title</textarea>", Submit({"tb_Title", "", "tb_Comment", "No title", "Button1", "Post comment"}))
+        Assert.Equal(0L, Query("SELECT COUNT(*) FROM Comments WHERE HotelID_FK = ?", hotel))
+        Assert.Contains("<td>anna</td><td>Lovely</td><td>Great breakfast</td>", Submit({"tb_Title", "Lovely", "tb_Comment", "Great breakfast", "Button1", "Post comment"}))
+    End Sub
+
+    <Fact>
+    Public Sub CheckedTagsAndTheNewestNewTagAreLinked()
+        Dim hotel As Long = NewHotel("Tag Inn")
+        Query("INSERT INTO Tags(Tag) VALUES (?)", "quiet")
+        SignIn(hotel)
+        Dim box As Match = Regex.Match(page, "name=""(CheckBoxList1\$\d+)"" value=""(\d+)"" /><label[^>]*>quiet<")
+        Submit({box.Groups(1).Value, box.Groups(2).Value, "TextBox1", "pool, spa", "Button2", "Tag"})
+        Assert.Equal(1L, Query("SELECT COUNT(*) FROM Tags WHERE Tag = ?", "pool"))
+        Assert.Equal("quiet| spa", Query("SELECT group_concat(Tag, '|') FROM Tags INNER JOIN HotelTagjunction ON Tags.ID = Tag_fkind WHERE Hotel_fkind = ?", hotel))
+    End Sub
+
+    <Fact>
+    Public Sub RatingTwiceLeavesTheLastRatingOnly()
+        Dim hotel As Long = NewHotel("Rate Inn")
+        SignIn(hotel)
+        Submit({"Rating1", "4", "Button3", "Rate"})
+        Dim html As String = Submit({"Rating1", "2", "Button3", "Rate"})
+        Assert.Equal("2", Query("SELECT group_concat(Rate) FROM Rating WHERE Hotel_fkID = ?", hotel))
+        Assert.Contains("Travellers by rate</th></tr><tr><td>2</td><td>1</td></tr></table>", html)
+    End Sub
+
+    <Fact>
+    Public Sub LikeIsStoredAndShowsImageInPlaceOfButton()
+        Dim hotel As Long = NewHotel("Like Inn")
+        SignIn(hotel)
+        Dim html As String = Submit({"Btn_like", "Like"})
+        Assert.Equal(1L, Query("SELECT COUNT(*) FROM HotelLikes WHERE Hotel_fkID = ? AND UserName = ? AND Liketime IS NOT NULL", hotel, "anna"))
+        Assert.Contains("id=""img_Like""", html)
+        Assert.DoesNotContain("id=""Btn_like""", html)
+        Assert.Contains("<td>Like Inn</td><td>1</td>", Open(""))
+    End Sub
 End Class
