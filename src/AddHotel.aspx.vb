@@ -41,10 +41,13 @@ Public Class AddHotel
 
     Protected Sub btn_AddNewHotel_Click(sender As Object, e As EventArgs) Handles btn_AddNewHotel.Click
         Dim suffix As String = CStr(getSuffix(f_Picture.FileName))
-        ' This generated name goes into the Picture column even when no file was saved.
+        ' This generated name goes into the Picture column only when its file is saved; else the
+        ' column is left empty.
         Dim filename As String = Guid.NewGuid.ToString & suffix
         If f_Picture.HasFile AndAlso IsImageSuffix(suffix) Then
             f_Picture.SaveAs(Server.MapPath("Image") + "/" + filename)
+        Else
+            filename = ""
         End If
 
         Dim con As New OleDbConnection(ConfigurationManager.ConnectionStrings("HatConnStr").ConnectionString)

@@ -67,6 +67,8 @@ Partial Class Details
 
             command2.Parameters.AddWithValue("@f1", Request.Params("ID"))
             Dim reader As OleDbDataReader = command2.ExecuteReader
+            reader.Close()
+            connection.Close()
             ' The grid is rebound so the new comment shows on this response.
             GridView1.DataBind()
             tb_Title.Text = ""
@@ -117,22 +119,24 @@ Partial Class Details
                 command2.CommandType = CommandType.Text
                 command2.Parameters.AddWithValue("@f1", singleTAG)
                 command2.ExecuteNonQuery()
+                ' The Tags row just inserted, the one with the highest ID, is linked to this hotel.
+                Dim command1 As OleDbCommand = New OleDbCommand("SELECT TOP 1 ID from Tags ORDER BY ID DESC", connection1)
+                Dim myReader As OleDbDataReader = command1.ExecuteReader
+                myReader.Read()
+                Dim TAGid As Object = myReader.GetValue(0)
+                myReader.Close()
+
+                Dim Checkboxcommand1 As New OleDbCommand(query1, connection1)
+                Checkboxcommand1.CommandType = CommandType.Text
+
+                Checkboxcommand1.Parameters.AddWithValue("@f1", Request.Params("ID"))
+                Checkboxcommand1.Parameters.AddWithValue("@f2", TAGid)
+                Checkboxcommand1.ExecuteNonQuery()
             Next
-            ' The Tags row with the highest ID is the one linked to this hotel.
-            Dim command1 As OleDbCommand = New OleDbCommand("SELECT TOP 1 ID from Tags ORDER BY ID DESC", connection1)
-            Dim myReader As OleDbDataReader = command1.ExecuteReader
-            myReader.Read()
-            Dim TAGid As Object = myReader.GetValue(0)
-
-            Dim Checkboxcommand1 As New OleDbCommand(query1, connection1)
-            Checkboxcommand1.CommandType = CommandType.Text
-
-            Checkboxcommand1.Parameters.AddWithValue("@f1", Request.Params("ID"))
-            Checkboxcommand1.Parameters.AddWithValue("@f2", TAGid)
-            Checkboxcommand1.ExecuteNonQuery()
 
 
         End If
+        connection1.Close()
 
     End Sub
     Protected Sub Button3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click

@@ -92,6 +92,10 @@ Namespace Global.System.Data.OleDb
         Public Function GetValue(ByVal i As Integer) As Object
             Return reader.GetValue(i)
         End Function
+
+        Public Sub Close()
+            reader.Close()
+        End Sub
     End Class
 
 End Namespace

@@ -80,9 +80,9 @@ Public Class SiteTests
 
     <Fact>
     Public Sub HotelSentWithFileThatIsNoImageIsAddedAndNoFileSaved()
-        Dim picture As String = AddHotel("Note Inn", "notes.txt", {65, 66})
-        Assert.EndsWith(".txt", picture)
-        Assert.False(File.Exists(picture))
+        Dim files As Integer = Directory.GetFiles(Path.Combine(Root, "Image")).Length
+        Assert.Equal(Path.Combine(Root, "Image", ""), AddHotel("Note Inn", "notes.txt", {65, 66}))
+        Assert.Equal(files, Directory.GetFiles(Path.Combine(Root, "Image")).Length)
     End Sub
 
     <Fact>
@@ -117,14 +117,14 @@ Public Class SiteTests
     End Sub
 
     <Fact>
-    Public Sub CheckedTagsAndTheNewestNewTagAreLinked()
+    Public Sub CheckedTagsAndEachNewTagAreLinked()
         Dim hotel As Long = NewHotel("Tag Inn")
         Query("INSERT INTO Tags(Tag) VALUES (?)", "quiet")
         SignIn(hotel)
         Dim box As Match = Regex.Match(page, "name=""(CheckBoxList1\$\d+)"" value=""(\d+)"" /><label[^>]*>quiet<")
         Submit({box.Groups(1).Value, box.Groups(2).Value, "TextBox1", "pool, spa", "Button2", "Tag"})
         Assert.Equal(1L, Query("SELECT COUNT(*) FROM Tags WHERE Tag = ?", "pool"))
-        Assert.Equal("quiet| spa", Query("SELECT group_concat(Tag, '|') FROM Tags INNER JOIN HotelTagjunction ON Tags.ID = Tag_fkind WHERE Hotel_fkind = ?", hotel))
+        Assert.Equal("quiet|pool| spa", Query("SELECT group_concat(Tag, '|') FROM Tags INNER JOIN HotelTagjunction ON Tags.ID = Tag_fkind WHERE Hotel_fkind = ?", hotel))
     End Sub
 
     <Fact>
