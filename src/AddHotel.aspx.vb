@@ -40,7 +40,7 @@ Public Class AddHotel
 
 
     Protected Sub btn_AddNewHotel_Click(sender As Object, e As EventArgs) Handles btn_AddNewHotel.Click
-        Dim suffix As String = CStr(getSuffix(f_Picture.FileName))
+        Dim suffix As String = getSuffix(f_Picture.FileName)
         ' This generated name goes into the Picture column only when its file is saved; else the
         ' column is left empty.
         Dim filename As String = Guid.NewGuid.ToString & suffix
